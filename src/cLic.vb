@@ -150,7 +150,7 @@ Module cLic
 			zPart = zPart + 1
 		Loop
 		If Len(WorkName) > 6 Then
-			cName = Left(WorkName, 6)
+			WorkName = Left(WorkName, 6)
 		End If
 
 		For zPart = 1 To Len(WorkName)
